@@ -1,0 +1,7 @@
+Partial Public Class frmSplash
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+End Class
