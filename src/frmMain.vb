@@ -823,7 +823,8 @@ lblErr:
     Private Sub mnuHlp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHlp2.Click
         'Open HTML Help File
         Dim proc As New Process
-        Process.Start(Application.StartupPath & "\Help\Help.chm")
+        ' Mono's shell execute does not reach the desktop's opener, so the file goes to xdg-open.
+        Process.Start("xdg-open", """" & IO.Path.Combine(Application.StartupPath, "Help", "Help.chm") & """")
         proc = Nothing
     End Sub
 

@@ -365,7 +365,8 @@ errhandler:
 
         End If
 
-        fMain.nI.Text = tPop & " Total Popups Destroyed" & vbCrLf & tEr & " Total Errors Destoyed" & vbCrLf & tBan & " Total Banners Destroyed"
+        ' A tray tooltip holds at most 63 characters.
+        fMain.nI.Text = tPop & " Popups" & vbCrLf & tEr & " Errors" & vbCrLf & tBan & " Banners Destroyed"
     End Function
 
 End Module
