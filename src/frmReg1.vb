@@ -31,8 +31,8 @@ Public Class frmReg1
         Dim Result As String
         Dim retval As Integer
         Dim Tmp6 As Integer
-        Dim Tmp7 As String
-        Dim VolumeNameBuffer As String
+        Dim Tmp7 As String = ""
+        Dim VolumeNameBuffer As String = ""
         'This retrieves the volume serial number of the given drive root
 
         retval = GetVolumeSerialNumber(RootPath, VolumeNameBuffer, Tmp4, Tmp5, Tmp1, Tmp6, Tmp7, Tmp2)
