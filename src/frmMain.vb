@@ -93,7 +93,8 @@ Public Class frmMain
         lv = getListview()
         Dim i As ListViewItem 'Reference for item that we've selected to delete
 
-        For Each i In lv.Items 'We'll open each list view but the currently selected one (So the user doesn't get freaky life image) and
+        ' The loops that remove rows walk a copy: Mono's item collections shift under a running For Each.
+        For Each i In New ArrayList(lv.Items) 'We'll open each list view but the currently selected one (So the user doesn't get freaky life image) and
             'delete it - But only if the ID matches
             If i.Checked = checkState Then 'If they're checked
                 ' Val reads only the leading digits and gives 0 for text with none, so this never
@@ -141,7 +142,7 @@ Public Class frmMain
         On Error Resume Next
         Dim lv As ListView
         lv = getListview()
-        For Each i As ListViewItem In lv.Items 'Ok, so we're going to loop for every item in the list. Perhaps I'm finnicky,
+        For Each i As ListViewItem In New ArrayList(lv.Items) 'Ok, so we're going to loop for every item in the list. Perhaps I'm finnicky,
             'but I think I want to check every item before I add them to the database. I don't want to give myself problems
             'trying to prevent, I'm going to cover my tail before anything happens.
 
@@ -388,7 +389,7 @@ lblErr:
         Dim checkState As Boolean
         checkState = True
         Dim li As ListViewItem
-        For Each li In lstWhite.Items
+        For Each li In New ArrayList(lstWhite.Items)
             If li.Checked = checkState Then
                 openDatabase("Select * From WhiteList Where ID=" & CLng(Val(li.Text))) 'Open the database so that we can delete this item
                 If rS.BOF And rS.EOF Then 'Make sure we excluded everything to make sure there are no items
@@ -422,7 +423,7 @@ lblErr:
         closeDatabase() 'Now close the database
         'Remove the item from the lstview
         Dim li As ListViewItem
-        For Each li In lstWhite.Items
+        For Each li In New ArrayList(lstWhite.Items)
             li.Remove()
         Next
         li = Nothing
