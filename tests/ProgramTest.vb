@@ -115,8 +115,10 @@ Public MustInherit Class ProgramTest
         Return New SHDocVw.ShellWindows().Cast(Of SHDocVw.InternetExplorer).ToList()
     End Function
 
+    ''' <summary>The live list row of a window: ID, URL, Popups, Errors, Banners.</summary>
     Protected Shared Function Row(ByVal window As SHDocVw.InternetExplorer) As String()
-        Dim item As ListViewItem = fMain.lstLive.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = window.HWND.ToString())
+        Dim id As String = Array.FindIndex(ieArray, Function(c) c IsNot Nothing AndAlso c.iE Is window).ToString()
+        Dim item As ListViewItem = fMain.lstLive.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = id)
         Return item.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()
     End Function
 
