@@ -34,10 +34,9 @@ Namespace SHDocVw
             Return Windows.ToArray().GetEnumerator()
         End Function
 
-        ''' <summary>With no index, the newest window.</summary>
-        Public Function Item(Optional ByVal index As Object = Nothing) As InternetExplorer
-            If index Is Nothing Then Return Windows(Windows.Count - 1)
-            Return Windows(CInt(index))
+        ''' <summary>The newest window.</summary>
+        Public Function Item() As InternetExplorer
+            Return Windows(Windows.Count - 1)
         End Function
 
         Friend Shared Sub Register(ByVal window As InternetExplorer)
@@ -104,7 +103,7 @@ Namespace SHDocVw
         Private ui As New Control
 
         Public Sub New()
-            ui.CreateControl()
+            ' The handle ties the window's events to the thread that made it.
             Dim handle As IntPtr = ui.Handle
             lastHWND += 1
             HWND = lastHWND

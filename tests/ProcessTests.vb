@@ -27,15 +27,15 @@ Public Class ProcessTests
         End Using
     End Function
 
-    Private Shared Function MainWindow() As String
+    ''' <summary>Waits for a visible window whose name matches, and activates it.</summary>
+    Private Shared Sub Activate(ByVal name As String)
         Dim found As String = ""
         Assert.True(Pump(Function()
-                             found = Xdotool("search --onlyvisible --name ""Trys Remaining""")
+                             found = Xdotool("search --onlyvisible --name """ & name & """")
                              Return found <> ""
                          End Function, 30))
-        Xdotool("windowactivate --sync " & found)
-        Return found
-    End Function
+        Xdotool("windowactivate --sync " & found.Split(CChar(vbLf))(0))
+    End Sub
 
     Public Overrides Sub Dispose()
         For Each program As Process In started
@@ -47,15 +47,10 @@ Public Class ProcessTests
     <Fact>
     Public Sub ASecondStartSaysAnInstanceRunsAndEnds()
         Dim first As Process = Start()
-        MainWindow()
+        Activate("Trys Remaining")
         Assert.Equal("", Xdotool("search --name ""^PELTARO Popup Destroyer 1.6$"""))
         Dim second As Process = Start()
-        Dim box As String = ""
-        Assert.True(Pump(Function()
-                             box = Xdotool("search --onlyvisible --name ""^PopupDestroyer16$""")
-                             Return box <> ""
-                         End Function, 30))
-        Xdotool("windowactivate --sync " & box)
+        Activate("^PopupDestroyer16$")
         Xdotool("key Return")
         Assert.True(second.WaitForExit(10000))
         Assert.False(first.HasExited)
@@ -73,7 +68,7 @@ Public Class ProcessTests
         Environment.SetEnvironmentVariable("PATH", bin & ":" & searchPath)
         Start()
         Environment.SetEnvironmentVariable("PATH", searchPath)
-        MainWindow()
+        Activate("Trys Remaining")
         Xdotool("key F1")
         Assert.True(Pump(Function() File.Exists(opened) AndAlso File.ReadAllText(opened) <> ""))
         Assert.Equal(Path.Combine(Folder, "Help", "Help.chm"), File.ReadAllText(opened).Trim().Replace("\", "/"))
@@ -82,7 +77,7 @@ Public Class ProcessTests
     <Fact>
     Public Sub FileExitEndsTheProgram()
         Dim program As Process = Start()
-        MainWindow()
+        Activate("Trys Remaining")
         Xdotool("key alt+f")
         Xdotool("key Up Return")
         Assert.True(program.WaitForExit(10000))

@@ -32,7 +32,8 @@ Public MustInherit Class ProgramTest
         For Each window As SHDocVw.InternetExplorer In New SHDocVw.ShellWindows
             window.Quit()
         Next
-        If cWin IsNot Nothing Then GetType(clsWin).GetProperty("sWin", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(cWin, Nothing)
+        ' Each start's clsWin listens to the browser stand-in for good: the next test starts afresh.
+        CType(GetType(SHDocVw.ShellWindows).GetField("Instances", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), IList).Clear()
         cWin = Nothing
         For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
             form.Dispose()
