@@ -3,9 +3,9 @@ Imports Microsoft.Win32
 Imports Mono.Data.Sqlite
 
 ''' <summary>
-''' Each test starts from a fresh registry store, no trial files and no databases, and builds the
-''' program's forms and module state the way Sub main and frmMain_Load do. The README's test
-''' command gives the run its own registry store (MONO_REGISTRY_PATH) and HOME.
+''' Each test starts from a fresh registry store, no trial files and no databases, and starts the
+''' program through Sub main. The README's test command gives the run its own registry store
+''' (MONO_REGISTRY_PATH) and HOME.
 ''' </summary>
 Public MustInherit Class ProgramTest
     Implements IDisposable
@@ -51,15 +51,29 @@ Public MustInherit Class ProgramTest
         Return found.Invoke(If(TypeOf target Is Type, Nothing, target), args)
     End Function
 
-    ''' <summary>The default options, splash and main window, as a start with tries left has them.</summary>
-    Protected Function StartMain() As frmMain
-        Call New clsREG().createKeys()
-        CallPrivate(GetType(modMain), "setRegEntrys")
-        fSplash = New frmSplash
-        fSplash.Show()
-        Call New frmMain().Show()
-        Return fMain
-    End Function
+    ''' <summary>
+    ''' Starts the program through Sub main, behind its trial check (a fresh store: a first start with
+    ''' 10 tries), runs the body in its message loop once the main window is up, then closes it.
+    ''' </summary>
+    Protected Shared Sub WithMain(ByVal body As Action(Of frmMain))
+        Dim failure As Exception = Nothing
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim main As frmMain = Form(Of frmMain)()
+                                   If main Is Nothing OrElse Not main.Visible Then Exit Sub
+                                   timer.Stop()
+                                   Try
+                                       body(main)
+                                   Catch ex As Exception
+                                       failure = ex
+                                   End Try
+                                   main.Close()
+                               End Sub
+        timer.Start()
+        modMain.main()
+        timer.Dispose()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
 
     Protected Shared Sub SetOption(ByVal name As String, ByVal value As String)
         Call New clsREG().setOtherValue(name, value, optPath)
