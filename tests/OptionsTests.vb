@@ -16,6 +16,7 @@ Public Class OptionsTests
                      Dim options As frmOpt = Form(Of frmOpt)()
                      Assert.Equal({True, False, True}, {options.chkdPop.Checked, options.chkStats.Checked, options.chkGMenu.Checked})
                      Assert.Equal({"Control", "001.wav"}, {options.comButton.Text, options.lblFile.Text})
+                     Assert.True(main.mnuExit.OwnerDraw)
                      options.chkdPop.Checked = False
                      options.chkStats.Checked = True
                      options.chkGMenu.Checked = False
