@@ -46,9 +46,7 @@ Public MustInherit Class ProgramTest
     End Function
 
     Protected Shared Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Dim type As Type = If(TypeOf target Is Type, CType(target, Type), target.GetType())
-        Dim found As MethodInfo = type.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static)
-        Return found.Invoke(If(TypeOf target Is Type, Nothing, target), args)
+        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
     End Function
 
     ''' <summary>
@@ -140,11 +138,10 @@ Public MustInherit Class ProgramTest
     ''' <summary>Runs SQL with parameters @0, @1, ... on one of the databases; gives the rows.</summary>
     Protected Shared Function Sql(ByVal database As String, ByVal text As String, ByVal ParamArray values() As Object) As List(Of Object())
         Dim rows As New List(Of Object())
-        If database = "Server.db" Or database = "PopupDestroyer.db" Then
-            Dim create As New ADODB.Connection
-            If database = "PopupDestroyer.db" Then create.Open("file") Else create.Open()
-            create.Close()
-        End If
+        ' The program's first connection makes the database from its .sql file.
+        Dim create As New ADODB.Connection
+        If database = "PopupDestroyer.db" Then create.Open("file") Else create.Open()
+        create.Close()
         Using db As New SqliteConnection("Data Source=" & Path.Combine(Folder, database))
             db.Open()
             Using cmd As New SqliteCommand(text, db)
