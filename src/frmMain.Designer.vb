@@ -712,7 +712,8 @@ Partial Class frmMain
         Me.llStats.TabIndex = 2
         Me.llStats.TabStop = True
         Me.llStats.Text = "Stats ->"
-        Me.llStats.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        ' Mono clips the text of a link that is not left-aligned.
+        Me.llStats.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'Panel1
         '
@@ -892,6 +893,7 @@ Partial Class frmMain
         'frmMain
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.AutoScale = False
         Me.ClientSize = New System.Drawing.Size(514, 243)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblFlashIcon, Me.Panel1, Me.llStats, Me.tbMain, Me.sbMain, Me.Media})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle

@@ -54,13 +54,24 @@ Public Class FormsTests
     Public Sub StatsLinkSlidesThePanelOpenAndClosed()
         WithMain(Sub(main)
                      Dim click As Action = Sub() CallPrivate(main, "llStats_LinkClicked", main.llStats, New LinkLabelLinkClickedEventArgs(main.llStats.Links(0)))
-                     Assert.Equal(520, main.Width)
+                     ' What the user sees: whether the link, its text drawn whole, and the panel lie inside the window.
+                     Dim shown As Func(Of Control, Boolean) = Function(c) main.ClientRectangle.Contains(c.Bounds)
+                     Dim linkShown As Func(Of String) = Function() (shown(main.llStats) And LinkInkWidth(main.llStats) >= main.llStats.PreferredWidth * 3 \ 4).ToString()
+                     Assert.Equal({"520", "True", "False"}, {main.Width.ToString(), linkShown(), shown(main.Panel1).ToString()})
                      click()
-                     Assert.Equal({"656", "<- Stats"}, {main.Width.ToString(), main.llStats.Text})
+                     Assert.Equal({"656", "<- Stats", "True", "True"}, {main.Width.ToString(), main.llStats.Text, linkShown(), shown(main.Panel1).ToString()})
                      click()
-                     Assert.Equal({"520", "Stats ->"}, {main.Width.ToString(), main.llStats.Text})
+                     Assert.Equal({"520", "Stats ->", "False"}, {main.Width.ToString(), main.llStats.Text, shown(main.Panel1).ToString()})
                  End Sub)
     End Sub
+
+    ''' <summary>How many pixels across the drawn link text spans.</summary>
+    Private Shared Function LinkInkWidth(ByVal link As LinkLabel) As Integer
+        Dim bitmap As New Drawing.Bitmap(link.Width, link.Height)
+        link.DrawToBitmap(bitmap, New Drawing.Rectangle(0, 0, link.Width, link.Height))
+        Dim inked As List(Of Integer) = Enumerable.Range(0, bitmap.Width).Where(Function(x) Enumerable.Range(0, bitmap.Height).Any(Function(y) bitmap.GetPixel(x, y).B > 150 And bitmap.GetPixel(x, y).R < 100)).ToList()
+        Return If(inked.Count = 0, 0, inked.Max() - inked.Min() + 1)
+    End Function
 
     ''' <summary>
     ''' Under Mono a form shown while minimized raises SizeChanged again and hides itself, so the
