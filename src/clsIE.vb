@@ -21,7 +21,7 @@ Public Class clsIE
     ''' GetAsyncKeyState is nonzero when the key is down now or was pressed since the last call, so
     ''' a quick tap also counts.
     ''' </summary>
-    Declare Function GetAsyncKeyState Lib "user32" (ByVal dwMessage As Long) As Integer
+    Declare Function GetAsyncKeyState Lib "user32" (ByVal dwMessage As Integer) As Short
 
     ''' <summary>
     ''' The row text is lstNum2, which findIndex later matches against lstNum to find this window's

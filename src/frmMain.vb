@@ -5,7 +5,7 @@ Public Class frmMain
     ''' Raises a top-level window to the front. mnuShow_Click uses it for the selected browser
     ''' window.
     ''' </summary>
-    Public Declare Function BringWindowToTop Lib "user32" (ByVal hwnd As Long) As Long
+    Public Declare Function BringWindowToTop Lib "user32" (ByVal hwnd As IntPtr) As Integer
 
     Public Sub New()
         MyBase.New()

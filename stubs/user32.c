@@ -5,7 +5,7 @@
 
 /* Nonzero while the key of a virtual-key code is held on the X display: 16 Shift, 17 Control,
    18 Alt, the codes that the Options dialog saves. Any other code gives 0. */
-int GetAsyncKeyState(long long vk)
+short GetAsyncKeyState(int vk)
 {
     KeySym left, right;
     switch (vk) {
@@ -25,11 +25,11 @@ int GetAsyncKeyState(long long vk)
         if (codes[i] != 0 && (keys[codes[i] / 8] & (1 << (codes[i] % 8))))
             held = 1;
     XCloseDisplay(display);
-    return held ? 0x8000 : 0;
+    return held ? (short)0x8000 : 0;
 }
 
 /* The stand-in browser has no window to raise. */
-long long BringWindowToTop(long long hwnd)
+int BringWindowToTop(void *hwnd)
 {
     (void)hwnd;
     return 0;
