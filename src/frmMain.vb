@@ -653,6 +653,7 @@ lblErr:
             End If
             rS.MoveNext()
         Loop
+        closeDatabase()
         'Now the Session List.. But IE doesn't update it.. Perhaps a force refresh?
         'HI - No need to code anything, because IE is automatically updating it, and since it is just a listview, it won't
         'mess with the selected items.

@@ -10,6 +10,7 @@ Public Class DataTests
                      Assert.Equal({"1", "3", "4", "5"}, Texts(main.lstToday))
                      Assert.Equal({"1", "2", "3", "4", "5"}, Texts(main.lstAll))
                      Assert.Empty(Texts(main.lstSession))
+                     Assert.Equal(0, cN.State)
 
                      main.tbMain.SelectedTab = main.tbLog
                      main.tabLog.SelectedTab = main.tbAll
