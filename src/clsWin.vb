@@ -17,7 +17,7 @@ Public Class clsWin
         ' Preserve keeps the existing entries. The upper bound becomes x, so any entries above x
         ' are dropped.
         ReDim Preserve ieArray(x)                    'Increase ieArray's size
-        ieArray(x) = New clsIE((sWin.Item), x)   'set the new window in collection
+        ieArray(x) = New clsIE(sWin.Item(sWin.Count - 1), x)   'set the new window in collection
         x = 0
     End Sub
 End Class

@@ -34,10 +34,16 @@ Namespace SHDocVw
             Return Windows.ToArray().GetEnumerator()
         End Function
 
-        ''' <summary>The newest window.</summary>
-        Public Function Item() As InternetExplorer
-            Return Windows(Windows.Count - 1)
+        ''' <summary>The window at index, in the order they registered: Count - 1 is the newest.</summary>
+        Public Function Item(ByVal index As Object) As InternetExplorer
+            Return Windows(CInt(index))
         End Function
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return Windows.Count
+            End Get
+        End Property
 
         Friend Shared Sub Register(ByVal window As InternetExplorer)
             Windows.Add(window)
