@@ -31,7 +31,7 @@ Public Class frmMain
 
     ''' <summary>
     ''' Deletes the focused log row by ID from the Logs table and from all three log views. On Error
-    ''' Resume Next makes each failed step get skipped rather than stop the sub.
+    ''' Resume Next skips a failed step; a failed database step leaves the views as they are.
     ''' </summary>
     Private Sub mnuSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSel.Click
         'This sub deletes an item from the currently selected list, from all lists and the database
@@ -56,6 +56,7 @@ Public Class frmMain
             rS.Update() 'Commit the change
         End If
         closeDatabase() 'Now close the database
+        If Err.Number <> 0 Then Exit Sub 'A failed open or delete leaves the row in every view
 
         'Now we remove it from the other views too
         For Each i In lstSession.Items 'We'll open each list view but the currently selected one (So the user doesn't get freaky life image) and
@@ -106,6 +107,7 @@ Public Class frmMain
                     rS.Update() 'Commit the change
                 End If
                 closeDatabase() 'Now close the database
+                If Err.Number <> 0 Then Exit Sub 'A failed open or delete leaves the row in every view
 
                 'Now we remove it from the other views too
                 For Each j As ListViewItem In lstSession.Items 'We'll open each list view but the currently selected one (So the user doesn't get freaky life image) and
@@ -153,6 +155,7 @@ Public Class frmMain
                 rS.Update() 'Commit the change
             End If
             closeDatabase() 'Now close the database
+            If Err.Number <> 0 Then Exit Sub 'A failed open or delete leaves the row in every view
 
             'Now we remove it from the other views too
             For Each j As ListViewItem In lstSession.Items 'We'll open each list view but the currently selected one (So the user doesn't get freaky life image) and
