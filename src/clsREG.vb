@@ -87,11 +87,11 @@ Public Class clsREG
     Public Function getOtherValue(rName As String, rPath As String)
         On Error Resume Next
         ' GetValue returns "" when the value is absent. If rPath itself is absent, OpenSubKey
-        ' returns Nothing and this line raises error 91.
-        regValue = Registry.LocalMachine.OpenSubKey(rPath, False).GetValue(rName, "")
+        ' returns Nothing and the next line raises error 91.
+        Dim rp = Registry.LocalMachine.OpenSubKey(rPath, False)
+        regValue = rp.GetValue(rName, "")
         ' Creating the missing key lets later setOtherValue calls on rPath succeed.
         If Err.Number = 91 Then Registry.LocalMachine.CreateSubKey(rPath)
-        Dim rp
         rp.close()
         rp = Nothing
         Return regValue
@@ -135,10 +135,10 @@ Public Class clsREG
 
     Public Function getValue(rName As String)
         On Error Resume Next
-        regValue = Registry.LocalMachine.OpenSubKey(regPath, False).GetValue(rName, "")
+        Dim rp = Registry.LocalMachine.OpenSubKey(regPath, False)
+        regValue = rp.GetValue(rName, "")
         If Err.Number = 91 Then
         End If
-        Dim rp
         rp.close()
         rp = Nothing
         Return regValue
