@@ -86,8 +86,6 @@ Public Class frmMain
     ''' </summary>
     Private Sub mnuCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCheck.Click
         'This is almost the exact same procedure as mnuSel_Click, except that it applies to checked items.
-        Dim checkState As Boolean
-        checkState = True
         'We will get a reference to the current list view
         On Error Resume Next
         Dim lv As ListView
@@ -97,7 +95,7 @@ Public Class frmMain
         ' The loops that remove rows walk a copy: Mono's item collections shift under a running For Each.
         For Each i In New ArrayList(lv.Items) 'We'll open each list view but the currently selected one (So the user doesn't get freaky life image) and
             'delete it - But only if the ID matches
-            If i.Checked = checkState Then 'If they're checked
+            If i.Checked = True Then 'If they're checked
                 ' Val reads only the leading digits and gives 0 for text with none, so this never
                 ' raises a conversion error. Val("12abc") gives 12.
                 openDatabase("Select * From Logs Where ID=" & CLng(Val(i.Text))) 'Open the database so that we can delete this item
@@ -389,11 +387,9 @@ lblErr:
         'This will loop through all the checked items in our lstWhite and delete them from the database and infact
         'the ListView. Sounds easy enough right?
         'Just copy and paste from the delete code.. :-)
-        Dim checkState As Boolean
-        checkState = True
         Dim li As ListViewItem
         For Each li In New ArrayList(lstWhite.Items)
-            If li.Checked = checkState Then
+            If li.Checked = True Then
                 openDatabase("Select * From WhiteList Where ID=" & CLng(Val(li.Text))) 'Open the database so that we can delete this item
                 If rS.BOF And rS.EOF Then 'Make sure we excluded everything to make sure there are no items
                 Else 'The other procedure of which I worry about makes me feel a little more concrete
@@ -413,12 +409,10 @@ lblErr:
     ''' Deletes every WhiteList row from the table, then empties lstWhite.
     ''' </summary>
     Private Sub mnuRAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRAll.Click
-        ' eof is only the value True, used as the loop's stop condition.
-        Dim eof As Boolean = True
         openDatabase("Select * From WhiteList") 'Open the database so that we can delete this item
         ' After Delete the cursor stays on the deleted row, so MoveNext is what moves it forward.
         ' The loop ends when EOF turns True.
-        Do While rS.EOF <> eof
+        Do While rS.EOF <> True
             rS.Delete()
             rS.Update()
             rS.MoveNext()
@@ -679,11 +673,10 @@ lblErr:
     ''' </summary>
     Public Function LoadOptions()
         'Load Options
-        Dim HK As Boolean = True
         loadRegistry() 'Load the Registry
         checkMenus() 'Load the Menus according to if they want them or not..
         ' showStats decides whether the form opens expanded (656) or collapsed (520).
-        If showStats = HK Then
+        If showStats = True Then
             Me.Width = 656
         Else
             Me.Width = 520
@@ -827,10 +820,8 @@ lblErr:
 
     Private Sub mnuHlp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHlp2.Click
         'Open HTML Help File
-        Dim proc As New Process
         ' Mono's shell execute does not reach the desktop's opener, so the file goes to xdg-open.
         Process.Start("xdg-open", """" & IO.Path.Combine(Application.StartupPath, "Help", "Help.chm") & """")
-        proc = Nothing
     End Sub
 
     Private Sub nI_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles nI.MouseDown

@@ -95,12 +95,11 @@ errhandler:
 
     Public Function PrevInstance() As Boolean
         Dim intProcCount As Integer
-        Dim ur As Boolean = True
         ' GetProcessesByName includes this process, so UBound (count minus one) above 0 means
         ' another process shares the name. The result stays False otherwise.
         intProcCount = UBound(System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName))
         If intProcCount > 0 Then
-            PrevInstance = ur
+            PrevInstance = True
         End If
 
     End Function
