@@ -252,9 +252,9 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' This handler is wired to mnuTools.Popup. The sound plays only when navSounds is on.
+    ''' The sound plays only when navSounds is on.
     ''' </summary>
-    Private Sub mnuOptions_Popup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTools.Popup
+    Private Sub mnuTools_Popup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTools.Popup
         'Play open sound
         If (navSounds = True) Then
             Media.Open(Application.StartupPath & "\Sounds\004.wav")
@@ -490,11 +490,11 @@ lblErr:
         MeasureItems(e, mnuSp1)
     End Sub
 
-    Private Sub mnuCUpdate_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles mnuUpdate.DrawItem
+    Private Sub mnuUpdate_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles mnuUpdate.DrawItem
         DrawItems(e, mnuUpdate, New Icon(Application.StartupPath & "\Icons\011.ico"))
     End Sub
 
-    Private Sub mnuCUpdate_MeasureItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs) Handles mnuUpdate.MeasureItem
+    Private Sub mnuUpdate_MeasureItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs) Handles mnuUpdate.MeasureItem
         MeasureItems(e, mnuUpdate)
     End Sub
 
