@@ -59,7 +59,7 @@ End Sub
 '--------------------------------------------------------------------------------------------------
 Public Sub DrawItems(ByVal EvDrawItems As DrawItemEventArgs, ByVal Mi As MenuItem, ByVal m_Icon As Icon)
     Dim brush As Brush
-    Dim cancel As Boolean
+    Dim disposeBrush As Boolean
     Dim buttonBounds As Rectangle
     Dim stringformat As StringFormat
     Dim borderDark As Pen
@@ -122,7 +122,7 @@ Public Sub DrawItems(ByVal EvDrawItems As DrawItemEventArgs, ByVal Mi As MenuIte
                 ' lower.
                 EvDrawItems.Graphics.DrawIcon(m_Icon, EvDrawItems.Bounds.Left + 2, EvDrawItems.Bounds.Top + 3) 'draw icon
             End If
-            cancel = True
+            disposeBrush = True
         Else
             brush = New SolidBrush(MenuBackColor)
             EvDrawItems.Graphics.FillRectangle(brush, buttonBounds)
@@ -135,7 +135,7 @@ Public Sub DrawItems(ByVal EvDrawItems As DrawItemEventArgs, ByVal Mi As MenuIte
             End If
         End If
 
-        If cancel = True Then
+        If disposeBrush = True Then
             brush.Dispose()
         End If
         brush = Nothing

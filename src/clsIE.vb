@@ -196,15 +196,15 @@ Public Class clsIE
     ''' matches. CDbl throws on a row whose text is not numeric.
     ''' </summary>
     Private Function findIndex() As Integer
-        Dim myLst As New ListViewItem
-        Dim inT As Integer
+        Dim myLst As ListViewItem
+        Dim rowIndex As Integer
         For Each myLst In fMain.lstLive.Items
             If CDbl(myLst.Text) = lstNum Then
-                inT = myLst.Index
+                rowIndex = myLst.Index
                 Exit For
             End If
         Next
-        Return inT
+        Return rowIndex
     End Function
 
     ''' <summary>
