@@ -1,6 +1,3 @@
-Imports System.Diagnostics.ProcessStartInfo
-Imports System.Runtime.InteropServices.Marshal
-Imports System.Object
 Imports SHDocVw
 Imports mshtml
 
