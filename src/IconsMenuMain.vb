@@ -180,7 +180,7 @@ Public Function GetRealText(ByVal Mi As MenuItem) As String
 
         Dim shortcutKeys As Keys = Mi.Shortcut
 
-        realText = String.Concat(realText, Convert.ToChar(9), TypeDescriptor.GetConverter(GetType(Keys)).ConvertToString(shortcutKeys))
+        realText = String.Concat(realText, vbTab, TypeDescriptor.GetConverter(GetType(Keys)).ConvertToString(shortcutKeys))
     End If
 
     Return realText
